@@ -1,0 +1,5 @@
+''' <summary>
+''' Base of the extractors of ControleLaitierGaldeNia billing rows.
+''' </summary>
+Public Class ControleLaitierGaldeNiaExtractor
+End Class
