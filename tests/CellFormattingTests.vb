@@ -16,17 +16,13 @@ Public Class CellFormattingTests
 		Return datagrid
 	End Function
 
-	Private Function Format(datagrid As GallaTor.Winforms.KryptonToolkit.Controls.DataGridView, columnName As String, row As ControleLaitierGaldeNia) As DataGridViewCellStyle
+	Private Function Format(columnName As String, row As ControleLaitierGaldeNia, Optional datagrid As GallaTor.Winforms.KryptonToolkit.Controls.DataGridView = Nothing) As DataGridViewCellStyle
 		Dim e As New DataGridViewCellFormattingEventArgs(0, 0, Nothing, GetType(String), New DataGridViewCellStyle())
-		extractor.CellFormatting(datagrid, columnName, row, e)
+		extractor.CellFormatting(If(datagrid, Grid(columnName)), columnName, row, e)
 		Return e.CellStyle
 	End Function
 
-	Private Function Format(columnName As String, row As ControleLaitierGaldeNia) As DataGridViewCellStyle
-		Return Format(Grid(columnName), columnName, row)
-	End Function
-
-	' Every value present, and billed as calculated.
+	' Every value present, and billed as calculated; visits 2 and 3 are empty, with no protocol.
 	Private Shared Function CleanRow() As ControleLaitierGaldeNia
 		Return New ControleLaitierGaldeNia With {
 			.LibelleNombreVPPassage1 = "12", .ProtocolePassage1 = CType(1, TypageProtocolePeseeCL),
@@ -51,13 +47,13 @@ Public Class CellFormattingTests
 		Dim datagrid = Grid("col_Selected")
 		Dim row = CleanRow()
 		row.LockSelect = True
-		Dim style = Format(datagrid, "col_Selected", row)
+		Dim style = Format("col_Selected", row, datagrid)
 		Assert.True(datagrid.Rows(0).Cells(0).ReadOnly)
 		Assert.Equal(Color.Gray, style.BackColor)
 		Assert.Equal(Color.DarkSlateGray, style.SelectionBackColor)
 
 		row.LockSelect = False
-		style = Format(datagrid, "col_Selected", row)
+		style = Format("col_Selected", row, datagrid)
 		Assert.False(datagrid.Rows(0).Cells(0).ReadOnly)
 		Assert.Equal(Color.Empty, style.BackColor)
 	End Sub
@@ -78,13 +74,11 @@ Public Class CellFormattingTests
 	End Sub
 
 	<Fact>
-	Public Sub EmptyVisitsAndExpectedAbsenceOfAdviceAreNotMissing()
+	Public Sub NoAdviceIsNotMissingWhereTheCalculationExpectsNone()
 		Dim row = CleanRow()
 		row.NombreConseilFacture = 0
 		row.NombreConseilCalcule = 0
 		row.AbsenceConseilCalcule = True
-		row.ProtocolePassage2 = TypageProtocolePeseeCL.Aucun
-		Assert.Equal(Color.Empty, Format("col_ContratPassage2", row).BackColor)
 		Assert.Equal(Color.Empty, Format("col_LibelleNombreConseilFacture", row).BackColor)
 	End Sub
 
